@@ -198,7 +198,10 @@ Public Class zhuceForm
             Texjq.Text = ""
             Texzc.Enabled = False
         Else
-            s = PhysicalDrive.GetSerialNumber(0)
+            Try
+                s = PhysicalDrive.GetSerialNumber(0)
+            Catch ex As NotSupportedException
+            End Try
             If s = "" Then s = "AGT2KUY6JGVB8R"
             s = "AGT2KUY6JGVB8R"
             Dim ma As String
@@ -223,7 +226,7 @@ Public Class zhuceForm
     End Sub
 
     Private Sub Butex_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Butex.Click
-
+        Me.Close()
     End Sub
 
 
